@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' is decrypted.
     ''' </summary>
     Friend Shared Function GetPrimaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(SettingsHolder.GetSettings().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
     End Function
 
     ''' <summary>
@@ -44,15 +44,15 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' text.
     ''' </summary>
     Friend Shared Sub SetPrimaryValue(ByVal value As String)
-        SettingsHolder.GetSettings().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
     Friend Shared Function GetSecondaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(SettingsHolder.GetSettings().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
     End Function
 
     Friend Shared Sub SetSecondaryValue(ByVal value As String)
-        SettingsHolder.GetSettings().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
     ''' <summary>
@@ -60,27 +60,27 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' InfoMode.
     ''' </summary>
     Friend Shared Function GetMode() As InfoMode
-        Return CType(SettingsHolder.GetSettings().getValue(CryptoHelper.EncryptWithFixedKey(""), 0, ""), InfoMode)
+        Return CType(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), 0, ""), InfoMode)
     End Function
 
     Friend Shared Sub SetMode(ByVal mode As InfoMode)
-        SettingsHolder.GetSettings().setValue(CryptoHelper.EncryptWithFixedKey(""), CStr(CInt(mode)), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CStr(CInt(mode)), "")
     End Sub
 
     Friend Shared Function GetTertiaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(SettingsHolder.GetSettings().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
     End Function
 
     Friend Shared Sub SetTertiaryValue(ByVal value As String)
-        SettingsHolder.GetSettings().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
     Friend Shared Function GetQuaternaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(SettingsHolder.GetSettings().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
     End Function
 
     Friend Shared Sub SetQuaternaryValue(ByVal value As String)
-        SettingsHolder.GetSettings().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
 End Class

@@ -5,8 +5,8 @@ Public Class frmAttivaLicenza
     Public Sub New()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
-        Me.Text = "Attivazione della Istanza di  " & Global.AppContext.GetApplication().Info.Title
-        Me.Text = Global.AppContext.GetApplication().Info.Title
+        Me.Text = "Attivazione della Istanza di  " & My.Application.Info.Title
+        Me.Text = My.Application.Info.Title
 
         '' Add any initialization after the InitializeComponent() call.
 
@@ -34,7 +34,7 @@ Public Class frmAttivaLicenza
         Catch ex As LicenseKeyException
             XtraMessageBox.Show("La Stringa di attivazione è Scorretta" & vbCrLf &
                             "La Voce di Collegato a è diversa ", "ATTENZIONE", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Catch ex As WebsiteSetting
+        Catch ex As LicenseInstanceException
             XtraMessageBox.Show("La License String inserita non appartiene a questa Istanza", "ERROR",
                                 MessageBoxButtons.OK, MessageBoxIcon.Error)
 

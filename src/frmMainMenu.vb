@@ -16,7 +16,7 @@ Public Class frmMainMenu
     ''' revision part of the version is not shown.
     ''' </summary>
     Private Sub frmMainMenu_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.Text = String.Format("{0} {1}.{2}.{3} (ENT) - {4}", AppContext.myProduct.Info.Title, AppContext.myProduct.Info.Version.Major, AppContext.myProduct.Info.Version.Minor, AppContext.myProduct.Info.Version.Build, AppContext.myProduct.Info.CompanyName)
+        Me.Text = String.Format("{0} {1}.{2}.{3} (ENT) - {4}", My.Application.Info.Title, My.Application.Info.Version.Major, My.Application.Info.Version.Minor, My.Application.Info.Version.Build, My.Application.Info.CompanyName)
         showParameters()
     End Sub
     ''' <summary>
