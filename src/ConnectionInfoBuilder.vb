@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
         If mode = InfoMode.Integrated Then
             result = FormatPair(primaryValue, secondaryValue)
         Else
-            result = String.Format("", New Object() {primaryValue, secondaryValue, tertiaryValue, quaternaryValue})
+            result = New SqlClient.SqlConnectionStringBuilder() With {.DataSource = primaryValue, .InitialCatalog = secondaryValue, .UserID = tertiaryValue, .Password = quaternaryValue}.ConnectionString
         End If
         Return result
     End Function
@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     End Function
 
     Friend Shared Function FormatPair(ByVal primaryValue As String, ByVal secondaryValue As String) As String
-        Return String.Format("", primaryValue, secondaryValue)
+        Return New SqlClient.SqlConnectionStringBuilder() With {.DataSource = primaryValue, .InitialCatalog = secondaryValue, .IntegratedSecurity = True}.ConnectionString
     End Function
 
     ''' <summary>
@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' is decrypted.
     ''' </summary>
     Friend Shared Function GetPrimaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey("NomeServer"), String.Empty, ""))
     End Function
 
     ''' <summary>
@@ -44,15 +44,15 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' text.
     ''' </summary>
     Friend Shared Sub SetPrimaryValue(ByVal value As String)
-        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey("NomeServer"), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
     Friend Shared Function GetSecondaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey("NomeDatabase"), String.Empty, ""))
     End Function
 
     Friend Shared Sub SetSecondaryValue(ByVal value As String)
-        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey("NomeDatabase"), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
     ''' <summary>
@@ -60,27 +60,27 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' InfoMode.
     ''' </summary>
     Friend Shared Function GetMode() As InfoMode
-        Return CType(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), 0, ""), InfoMode)
+        Return CType(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey("Autenticazione"), 0, ""), InfoMode)
     End Function
 
     Friend Shared Sub SetMode(ByVal mode As InfoMode)
-        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CStr(CInt(mode)), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey("Autenticazione"), CStr(CInt(mode)), "")
     End Sub
 
     Friend Shared Function GetTertiaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey("NomeUtente"), String.Empty, ""))
     End Function
 
     Friend Shared Sub SetTertiaryValue(ByVal value As String)
-        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey("NomeUtente"), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
     Friend Shared Function GetQuaternaryValue() As String
-        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey(""), String.Empty, ""))
+        Return CryptoHelper.DecryptWithFixedKey(RegistrySettings.GetInstance().getValue(CryptoHelper.EncryptWithFixedKey("Password"), String.Empty, ""))
     End Function
 
     Friend Shared Sub SetQuaternaryValue(ByVal value As String)
-        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey(""), CryptoHelper.EncryptWithFixedKey(value), "")
+        RegistrySettings.GetInstance().setValue(CryptoHelper.EncryptWithFixedKey("Password"), CryptoHelper.EncryptWithFixedKey(value), "")
     End Sub
 
 End Class
