@@ -188,7 +188,7 @@ Public Class frmMainMenu
         ' AutoCreateOption.None keeps XPO from creating or altering the source schema.
         Using accessLayer As IDataLayer = XpoDefault.GetDataLayer(AccessConnectionProvider.GetConnectionString(Me.FilePathEdit.Text, String.Empty, "<access-db-password>"), AutoCreateOption.None)
             Using sourceSession As New DevExpress.Xpo.Session(accessLayer)
-                Using targetLayer As IDataLayer = SqlServerDataProvider.CreateDataLayerFromConnectionString(connectionString)
+                Using targetLayer As IDataLayer = SqlServerDataProvider.CreateDataLayerWithOption(connectionString, AutoCreateOption.DatabaseAndSchema)
                     ' The drop runs on its own Session before the UnitOfWork opens. If a later
                     ' import throws, the four tables stay dropped. A failing DROP, for example on
                     ' a missing table, throws out of this handler before any table is copied.
