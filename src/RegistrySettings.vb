@@ -5,15 +5,15 @@ Imports Microsoft.Win32
 ''' </summary>
 Friend NotInheritable Class RegistrySettings
 
-    Private Shared ReadOnly _instance As New CALTEVEX.com.DNSettings("Software\CALTEVEX\NegozioFacile")
+    Private Shared ReadOnly _instance As New CALTEVEX.COM.DNSettings("Software\CALTEVEX\NegozioFacile")
 
-    Friend Shared Function GetInstance() As CALTEVEX.com.DNSettings
+    Friend Shared Function GetInstance() As CALTEVEX.COM.DNSettings
         Return _instance
     End Function
 
 End Class
 
-Namespace Global.CALTEVEX.com
+Namespace Global.CALTEVEX.COM
 
     ''' <summary>
     ''' Settings kept in the current user's registry, a key per section under the store's key. A blank
