@@ -82,10 +82,8 @@ Namespace DevExpress.Xpo.DB
                     Select Case Type.GetTypeCode(member.MemberType)
                         Case TypeCode.Decimal
                             columnType = GetSqlCreateColumnTypeForDecimal(table, New DBColumn(member.Name))
-                        Case TypeCode.Boolean, TypeCode.Byte, TypeCode.Int16, TypeCode.Int32, TypeCode.Int64
+                        Case TypeCode.Boolean, TypeCode.Int32
                             columnType = "INTEGER"
-                        Case TypeCode.Single, TypeCode.Double
-                            columnType = "REAL"
                     End Select
                 End If
                 columns.Add(String.Format("""{0}"" {1}{2}", member.Name, columnType, If(member Is info.KeyProperty, " PRIMARY KEY", "")))

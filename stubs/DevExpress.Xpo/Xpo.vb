@@ -116,7 +116,6 @@ Namespace DevExpress.Xpo
         Friend Shared Function FromDb(ByVal value As Object, ByVal type As Type) As Object
             If type Is GetType(Guid) AndAlso TypeOf value Is String Then Return New Guid(CStr(value))
             If type Is GetType(Date) AndAlso TypeOf value Is String Then Return Date.Parse(CStr(value), CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind)
-            If type.IsEnum Then Return [Enum].ToObject(type, value)
             Return Convert.ChangeType(value, type, CultureInfo.InvariantCulture)
         End Function
     End Class
