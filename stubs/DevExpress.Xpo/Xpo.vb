@@ -199,7 +199,7 @@ Namespace DevExpress.Xpo
         ''' </summary>
         Public Function GetObjectByKey(ByVal classType As Type, ByVal key As Object) As Object
             Dim found As XPBaseObject = Nothing
-            If _objects.TryGetValue(classType.FullName & "|" & key.ToString(), found) Then Return found
+            If _objects.TryGetValue(MapKey(classType, key), found) Then Return found
             Dim rows As List(Of Object()) = Provider.SelectRows(GetClassInfo(classType), key)
             Return If(rows.Count = 0, Nothing, Load(GetClassInfo(classType), rows(0)))
         End Function
@@ -211,7 +211,7 @@ Namespace DevExpress.Xpo
         Private Function Load(ByVal info As XPClassInfo, ByVal row As Object()) As XPBaseObject
             Dim key As Object = XPMemberInfo.FromDb(row(info.PersistentProperties.IndexOf(info.KeyProperty)), info.KeyProperty.MemberType)
             Dim obj As XPBaseObject = Nothing
-            If _objects.TryGetValue(info.ClassType.FullName & "|" & key.ToString(), obj) Then Return obj
+            If _objects.TryGetValue(MapKey(info.ClassType, key), obj) Then Return obj
             _loading = True
             Try
                 obj = CType(Activator.CreateInstance(info.ClassType, Me), XPBaseObject)
@@ -231,8 +231,12 @@ Namespace DevExpress.Xpo
             Return obj
         End Function
 
+        Private Shared Function MapKey(ByVal classType As Type, ByVal key As Object) As String
+            Return classType.FullName & "|" & key.ToString()
+        End Function
+
         Private Sub Remember(ByVal obj As XPBaseObject, ByVal key As Object)
-            _objects(obj.GetType().FullName & "|" & key.ToString()) = obj
+            _objects(MapKey(obj.GetType(), key)) = obj
             _stored.Add(obj)
         End Sub
 
