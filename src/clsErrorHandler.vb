@@ -44,8 +44,9 @@ Friend NotInheritable Class clsErrorHandler
 
     Private Function WriteLog() As String
         Dim text As String = String.Format("Origine: {0}{1}Descrizione: {2}{1}Log: {3}{1}{4}", _source, vbCrLf, _description, Log, _exception)
-        Directory.CreateDirectory(AppPaths.GetApplicationDataFolder())
-        File.AppendAllText(Path.Combine(AppPaths.GetApplicationDataFolder(), "errori.log"), Now.ToString() & vbCrLf & text & vbCrLf & vbCrLf)
+        Dim folder As String = AppPaths.GetApplicationDataFolder()
+        Directory.CreateDirectory(folder)
+        File.AppendAllText(Path.Combine(folder, "errori.log"), Now.ToString() & vbCrLf & text & vbCrLf & vbCrLf)
         Return text
     End Function
 
