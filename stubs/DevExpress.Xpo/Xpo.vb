@@ -200,12 +200,14 @@ Namespace DevExpress.Xpo
         Public Function GetObjectByKey(ByVal classType As Type, ByVal key As Object) As Object
             Dim found As XPBaseObject = Nothing
             If _objects.TryGetValue(MapKey(classType, key), found) Then Return found
-            Dim rows As List(Of Object()) = Provider.SelectRows(GetClassInfo(classType), key)
-            Return If(rows.Count = 0, Nothing, Load(GetClassInfo(classType), rows(0)))
+            Dim info As XPClassInfo = GetClassInfo(classType)
+            Dim rows As List(Of Object()) = Provider.SelectRows(info, key)
+            Return If(rows.Count = 0, Nothing, Load(info, rows(0)))
         End Function
 
         Friend Function LoadAll(ByVal classType As Type) As List(Of XPBaseObject)
-            Return Provider.SelectRows(GetClassInfo(classType), Nothing).Select(Function(row) Load(GetClassInfo(classType), row)).ToList()
+            Dim info As XPClassInfo = GetClassInfo(classType)
+            Return Provider.SelectRows(info, Nothing).Select(Function(row) Load(info, row)).ToList()
         End Function
 
         Private Function Load(ByVal info As XPClassInfo, ByVal row As Object()) As XPBaseObject
