@@ -179,216 +179,219 @@ Public Class frmMainMenu
             Exit Sub
         End If
         ShowSplash()
-        Dim connectionString As String = ConnectionInfoBuilder.FormatPair(Me.ServerEdit.Text, Me.DatabaseEdit.Text)
-        ' Index 1 maps to SQL Server authentication with the typed user and password. Any other
-        ' index uses the server and database pair alone.
-        If Me.AuthModeCombo.SelectedIndex = 1 Then
-            connectionString = ConnectionInfoBuilder.FormatWithMode(Me.ServerEdit.Text, Me.DatabaseEdit.Text, ConnectionInfoBuilder.InfoMode.SqlServerAuthentication, Me.UserNameEdit.Text, Me.PasswordEdit.Text)
-        End If
-        ' AutoCreateOption.None keeps XPO from creating or altering the source schema.
-        Using accessLayer As IDataLayer = XpoDefault.GetDataLayer(AccessConnectionProvider.GetConnectionString(Me.FilePathEdit.Text, String.Empty, "<access-db-password>"), AutoCreateOption.None)
-            Using sourceSession As New DevExpress.Xpo.Session(accessLayer)
-                Using targetLayer As IDataLayer = SqlServerDataProvider.CreateDataLayerWithOption(connectionString, AutoCreateOption.DatabaseAndSchema)
-                    ' The drop runs on its own Session before the UnitOfWork opens. If a later
-                    ' import throws, the four tables stay dropped. A failing DROP, for example on
-                    ' a missing table, throws out of this handler before any table is copied.
-                    deleteAllDB(targetLayer)
-                    Using UoW As New UnitOfWork(targetLayer)
-                        Dim context As New ImportContext(UoW)
-                        SetSplashDescription("")
-                        ' articolo holds references to produttori, Merceologiche, codiciIVA,
-                        ' Dipartimenti and fornitore (the generator below assigns all five), and
-                        ' each of those is imported before articolo. Keep a table ahead of the
-                        ' tables that point to it when adding or moving lines.
-                        ImportTable(Of regimeFiscale)(sourceSession, context)
-                        ImportTable(Of tipoCliente)(sourceSession, context)
-                        ImportTable(Of azi)(sourceSession, context)
-                        ImportTable(Of agente)(sourceSession, context)
-                        ImportTable(Of banca)(sourceSession, context)
-                        ImportTable(Of buoni)(sourceSession, context)
-                        ImportTable(Of causaliTrasporto)(sourceSession, context)
-                        ImportTable(Of nazione)(sourceSession, context)
-                        ImportTable(Of pagamento)(sourceSession, context)
-                        ImportTable(Of produttori)(sourceSession, context)
-                        ImportTable(Of Merceologiche)(sourceSession, context)
-                        ImportTable(Of staff)(sourceSession, context)
-                        ImportTable(Of listino)(sourceSession, context)
-                        ImportTable(Of cliente)(sourceSession, context)
-                        ImportTable(Of clienteSede)(sourceSession, context)
-                        ImportTable(Of clienteConto)(sourceSession, context)
-                        ImportTable(Of cliente_contatto)(sourceSession, context)
-                        ImportTable(Of cliente_contatto_tipo)(sourceSession, context)
-                        ImportTable(Of codiceIVA_natura)(sourceSession, context)
-                        ImportTable(Of codiciIVA)(sourceSession, context)
-                        ImportTable(Of colore)(sourceSession, context)
-                        ImportTable(Of contatti)(sourceSession, context)
-                        ImportTable(Of conto)(sourceSession, context)
-                        ImportTable(Of contoAcquisto)(sourceSession, context)
-                        ImportTable(Of coppa)(sourceSession, context)
-                        ImportTable(Of Dipartimenti)(sourceSession, context)
-                        ImportTable(Of fornitore)(sourceSession, context)
-                        ImportTable(Of genere)(sourceSession, context)
-                        ImportTable(Of giftCard)(sourceSession, context)
-                        ImportTable(Of giftCardsMovimento)(sourceSession, context)
-                        ImportTable(Of permesso)(sourceSession, context)
-                        ImportTable(Of postazioni)(sourceSession, context)
-                        ImportTable(Of promozione)(sourceSession, context)
-                        ImportTable(Of sconto)(sourceSession, context)
-                        ImportTable(Of stagione)(sourceSession, context)
-                        ImportTable(Of tgSistema)(sourceSession, context)
-                        ImportTable(Of taglia)(sourceSession, context)
-                        ImportTable(Of tessuti)(sourceSession, context)
-                        ImportTable(Of tINI)(sourceSession, context)
-                        ImportTable(Of tipoPagamento)(sourceSession, context)
-                        ImportTable(Of unitaDiMisura)(sourceSession, context)
-                        ImportTable(Of vettore)(sourceSession, context)
-                        ImportTable(Of famiglia)(sourceSession, context)
-                        ImportTable(Of Costanti)(sourceSession, context)
-                        ImportTable(Of articolo)(sourceSession, context)
-                        ImportLinkedTable(Of articoloImmagine)(sourceSession, context)
-                        ImportTable(Of contratto)(sourceSession, context)
-                        ImportTable(Of articoloInNoleggio)(sourceSession, context)
-                        ImportTable(Of fatturaTipi)(sourceSession, context)
-                        ImportTable(Of fattureSerie)(sourceSession, context)
-                        ' docTes and docRig share one Try, so an exception in docTes also skips
-                        ' docRig. The error is logged and the import goes on with the next table.
-                        Try
-                            ImportTable(Of docTes)(sourceSession, context)
-                            ImportTable(Of docRig)(sourceSession, context)
-                        Catch ex As Exception
-                            Call New clsErrorHandler("", ex, "").handleError()
-                        End Try
-                        Try
-                            ImportTable(Of datiFattura)(sourceSession, context)
-                        Catch ex As Exception
-                            Call New clsErrorHandler("", ex, "").handleError()
-                        End Try
-                        ' A failure in docTesPagamento is swallowed. It only breaks into the
-                        ' debugger when one is attached.
-                        Try
-                            ImportTable(Of docTesPagamento)(sourceSession, context)
-                        Catch
-                            If Debugger.IsAttached Then
-                                Debugger.Break()
-                            End If
-                        End Try
-                        ImportTable(Of conto)(sourceSession, context)
-                        ImportTable(Of contoAcquisto)(sourceSession, context)
-                        ImportTable(Of documentoDiSpesa_Tes)(sourceSession, context)
-                        ImportTable(Of documentoDiSpesa_Rig)(sourceSession, context)
-                        ImportTable(Of documentoDiSpesa_Scadenza)(sourceSession, context)
-                        ImportTable(Of fidelityTipiMovimento)(sourceSession, context)
-                        ImportTable(Of fidelityPremio)(sourceSession, context)
-                        ImportLinkedTable(Of fidelityArticoloScaricato)(sourceSession, context)
-                        ImportTable(Of fidelityPuntiTipoCliente)(sourceSession, context)
-                        ImportTable(Of fidelityPunto)(sourceSession, context)
-                        ImportTable(Of listinoArticolo)(sourceSession, context)
-                        ImportTable(Of lotto)(sourceSession, context)
-                        ImportTable(Of ordineTes)(sourceSession, context)
-                        ImportTable(Of ordineRig)(sourceSession, context)
-                        ImportLinkedTable(Of ordineLotto)(sourceSession, context)
-                        ImportTable(Of promozioneArticolo)(sourceSession, context)
-                        ImportTable(Of savedDocTes)(sourceSession, context)
-                        ImportTable(Of savedDocRig)(sourceSession, context)
-                        ImportTable(Of savedDocDati)(sourceSession, context)
-                        ImportLinkedTable(Of affiliazioniRisultato)(sourceSession, context)
-                        ImportTable(Of AffiliazioniSetting)(sourceSession, context)
-                        ImportTable(Of appuntamento)(sourceSession, context)
-                        ImportLinkedTable(Of appuntamentoArticoli)(sourceSession, context)
-                        ImportTable(Of artfor)(sourceSession, context)
-                        ImportLinkedTable(Of articoliCollegati)(sourceSession, context)
-                        ImportTable(Of categoriaWeb)(sourceSession, context)
-                        ImportTable(Of categoriaWebML)(sourceSession, context)
-                        ImportLinkedTable(Of articoloCategorieWeb)(sourceSession, context)
-                        ImportTable(Of gruppoStatistico)(sourceSession, context)
-                        ImportTable(Of articoloGruppoStatistico)(sourceSession, context)
-                        ImportLinkedTable(Of articoloUpsell)(sourceSession, context)
-                        ImportTable(Of aziRisorse)(sourceSession, context)
-                        ImportTable(Of cab)(sourceSession, context)
-                        ImportTable(Of contante)(sourceSession, context)
-                        ImportTable(Of chiusura)(sourceSession, context)
-                        ImportTable(Of chiusuraConteggio)(sourceSession, context)
-                        ImportLinkedTable(Of clienteServizi)(sourceSession, context)
-                        ImportTable(Of eCLanguage)(sourceSession, context)
-                        ImportLinkedTable(Of famigliaCategorieWeb)(sourceSession, context)
-                        ImportLinkedTable(Of famigliaImmagine)(sourceSession, context)
-                        ImportTable(Of immaginiArticolo)(sourceSession, context)
-                        ImportTable(Of movimentiDiCassa)(sourceSession, context)
-                        ImportTable(Of movimento)(sourceSession, context)
-                        ImportTable(Of msgTemplate)(sourceSession, context)
-                        ImportTable(Of riparazioneLaboratorio)(sourceSession, context)
-                        ImportTable(Of riparazioneStato)(sourceSession, context)
-                        ImportTable(Of riparazione)(sourceSession, context)
-                        ImportTable(Of riparazioneDocumento)(sourceSession, context)
-                        ImportTable(Of riparazioneNote)(sourceSession, context)
-                        ImportTable(Of riparazioneRiga)(sourceSession, context)
-                        ImportTable(Of riparazioneStatoHistory)(sourceSession, context)
-                        ImportTable(Of sede_ddtTes)(sourceSession, context)
-                        ImportTable(Of sede_ddtRig)(sourceSession, context)
-                        ImportTable(Of webCliente)(sourceSession, context)
-                        ImportTable(Of webOrdine)(sourceSession, context)
-                        ImportTable(Of webOrdineRig)(sourceSession, context)
-                        ImportTable(Of docCaricoTipo)(sourceSession, context)
-                        ImportTable(Of docCaricoTes)(sourceSession, context)
-                        ImportTable(Of docCaricoRig)(sourceSession, context)
-                        ImportTable(Of tag)(sourceSession, context)
-                        ImportTable(Of userLogMov)(sourceSession, context)
-                        ImportTable(Of layouts)(sourceSession, context)
-                        ImportTable(Of buoni)(sourceSession, context)
-                        ImportTable(Of tagClienti)(sourceSession, context)
-                        ImportTable(Of coupon)(sourceSession, context)
-                        ImportLinkedTable(Of coupon_articolo)(sourceSession, context)
-                        ImportTable(Of email_account)(sourceSession, context)
-                        ImportTable(Of coupon_code)(sourceSession, context)
-                        ImportTable(Of origine_documento)(sourceSession, context)
-                        ImportTable(Of tipo_pagamento_scontrino)(sourceSession, context)
-                        ImportTable(Of webCustomField)(sourceSession, context)
-                        ' All imports share this UnitOfWork and this is its only commit here. An
-                        ' exception from an unguarded import leaves the method before this line.
-                        UoW.CommitChanges()
+        Try
+            Dim connectionString As String = ConnectionInfoBuilder.FormatPair(Me.ServerEdit.Text, Me.DatabaseEdit.Text)
+            ' Index 1 maps to SQL Server authentication with the typed user and password. Any other
+            ' index uses the server and database pair alone.
+            If Me.AuthModeCombo.SelectedIndex = 1 Then
+                connectionString = ConnectionInfoBuilder.FormatWithMode(Me.ServerEdit.Text, Me.DatabaseEdit.Text, ConnectionInfoBuilder.InfoMode.SqlServerAuthentication, Me.UserNameEdit.Text, Me.PasswordEdit.Text)
+            End If
+            ' AutoCreateOption.None keeps XPO from creating or altering the source schema.
+            Using accessLayer As IDataLayer = XpoDefault.GetDataLayer(AccessConnectionProvider.GetConnectionString(Me.FilePathEdit.Text, String.Empty, "<access-db-password>"), AutoCreateOption.None)
+                Using sourceSession As New DevExpress.Xpo.Session(accessLayer)
+                    Using targetLayer As IDataLayer = SqlServerDataProvider.CreateDataLayerWithOption(connectionString, AutoCreateOption.DatabaseAndSchema)
+                        ' The drop runs on its own Session before the UnitOfWork opens. If a later
+                        ' import throws, the four tables stay dropped. A failing DROP, for example on
+                        ' a missing table, throws out of this handler before any table is copied.
+                        deleteAllDB(targetLayer)
+                        Using UoW As New UnitOfWork(targetLayer)
+                            Dim context As New ImportContext(UoW)
+                            SetSplashDescription("")
+                            ' articolo holds references to produttori, Merceologiche, codiciIVA,
+                            ' Dipartimenti and fornitore (the generator below assigns all five), and
+                            ' each of those is imported before articolo. Keep a table ahead of the
+                            ' tables that point to it when adding or moving lines.
+                            ImportTable(Of regimeFiscale)(sourceSession, context)
+                            ImportTable(Of tipoCliente)(sourceSession, context)
+                            ImportTable(Of azi)(sourceSession, context)
+                            ImportTable(Of agente)(sourceSession, context)
+                            ImportTable(Of banca)(sourceSession, context)
+                            ImportTable(Of buoni)(sourceSession, context)
+                            ImportTable(Of causaliTrasporto)(sourceSession, context)
+                            ImportTable(Of nazione)(sourceSession, context)
+                            ImportTable(Of pagamento)(sourceSession, context)
+                            ImportTable(Of produttori)(sourceSession, context)
+                            ImportTable(Of Merceologiche)(sourceSession, context)
+                            ImportTable(Of staff)(sourceSession, context)
+                            ImportTable(Of listino)(sourceSession, context)
+                            ImportTable(Of cliente)(sourceSession, context)
+                            ImportTable(Of clienteSede)(sourceSession, context)
+                            ImportTable(Of clienteConto)(sourceSession, context)
+                            ImportTable(Of cliente_contatto)(sourceSession, context)
+                            ImportTable(Of cliente_contatto_tipo)(sourceSession, context)
+                            ImportTable(Of codiceIVA_natura)(sourceSession, context)
+                            ImportTable(Of codiciIVA)(sourceSession, context)
+                            ImportTable(Of colore)(sourceSession, context)
+                            ImportTable(Of contatti)(sourceSession, context)
+                            ImportTable(Of conto)(sourceSession, context)
+                            ImportTable(Of contoAcquisto)(sourceSession, context)
+                            ImportTable(Of coppa)(sourceSession, context)
+                            ImportTable(Of Dipartimenti)(sourceSession, context)
+                            ImportTable(Of fornitore)(sourceSession, context)
+                            ImportTable(Of genere)(sourceSession, context)
+                            ImportTable(Of giftCard)(sourceSession, context)
+                            ImportTable(Of giftCardsMovimento)(sourceSession, context)
+                            ImportTable(Of permesso)(sourceSession, context)
+                            ImportTable(Of postazioni)(sourceSession, context)
+                            ImportTable(Of promozione)(sourceSession, context)
+                            ImportTable(Of sconto)(sourceSession, context)
+                            ImportTable(Of stagione)(sourceSession, context)
+                            ImportTable(Of tgSistema)(sourceSession, context)
+                            ImportTable(Of taglia)(sourceSession, context)
+                            ImportTable(Of tessuti)(sourceSession, context)
+                            ImportTable(Of tINI)(sourceSession, context)
+                            ImportTable(Of tipoPagamento)(sourceSession, context)
+                            ImportTable(Of unitaDiMisura)(sourceSession, context)
+                            ImportTable(Of vettore)(sourceSession, context)
+                            ImportTable(Of famiglia)(sourceSession, context)
+                            ImportTable(Of Costanti)(sourceSession, context)
+                            ImportTable(Of articolo)(sourceSession, context)
+                            ImportLinkedTable(Of articoloImmagine)(sourceSession, context)
+                            ImportTable(Of contratto)(sourceSession, context)
+                            ImportTable(Of articoloInNoleggio)(sourceSession, context)
+                            ImportTable(Of fatturaTipi)(sourceSession, context)
+                            ImportTable(Of fattureSerie)(sourceSession, context)
+                            ' docTes and docRig share one Try, so an exception in docTes also skips
+                            ' docRig. The error is logged and the import goes on with the next table.
+                            Try
+                                ImportTable(Of docTes)(sourceSession, context)
+                                ImportTable(Of docRig)(sourceSession, context)
+                            Catch ex As Exception
+                                Call New clsErrorHandler("", ex, "").handleError()
+                            End Try
+                            Try
+                                ImportTable(Of datiFattura)(sourceSession, context)
+                            Catch ex As Exception
+                                Call New clsErrorHandler("", ex, "").handleError()
+                            End Try
+                            ' A failure in docTesPagamento is swallowed. It only breaks into the
+                            ' debugger when one is attached.
+                            Try
+                                ImportTable(Of docTesPagamento)(sourceSession, context)
+                            Catch
+                                If Debugger.IsAttached Then
+                                    Debugger.Break()
+                                End If
+                            End Try
+                            ImportTable(Of conto)(sourceSession, context)
+                            ImportTable(Of contoAcquisto)(sourceSession, context)
+                            ImportTable(Of documentoDiSpesa_Tes)(sourceSession, context)
+                            ImportTable(Of documentoDiSpesa_Rig)(sourceSession, context)
+                            ImportTable(Of documentoDiSpesa_Scadenza)(sourceSession, context)
+                            ImportTable(Of fidelityTipiMovimento)(sourceSession, context)
+                            ImportTable(Of fidelityPremio)(sourceSession, context)
+                            ImportLinkedTable(Of fidelityArticoloScaricato)(sourceSession, context)
+                            ImportTable(Of fidelityPuntiTipoCliente)(sourceSession, context)
+                            ImportTable(Of fidelityPunto)(sourceSession, context)
+                            ImportTable(Of listinoArticolo)(sourceSession, context)
+                            ImportTable(Of lotto)(sourceSession, context)
+                            ImportTable(Of ordineTes)(sourceSession, context)
+                            ImportTable(Of ordineRig)(sourceSession, context)
+                            ImportLinkedTable(Of ordineLotto)(sourceSession, context)
+                            ImportTable(Of promozioneArticolo)(sourceSession, context)
+                            ImportTable(Of savedDocTes)(sourceSession, context)
+                            ImportTable(Of savedDocRig)(sourceSession, context)
+                            ImportTable(Of savedDocDati)(sourceSession, context)
+                            ImportLinkedTable(Of affiliazioniRisultato)(sourceSession, context)
+                            ImportTable(Of AffiliazioniSetting)(sourceSession, context)
+                            ImportTable(Of appuntamento)(sourceSession, context)
+                            ImportLinkedTable(Of appuntamentoArticoli)(sourceSession, context)
+                            ImportTable(Of artfor)(sourceSession, context)
+                            ImportLinkedTable(Of articoliCollegati)(sourceSession, context)
+                            ImportTable(Of categoriaWeb)(sourceSession, context)
+                            ImportTable(Of categoriaWebML)(sourceSession, context)
+                            ImportLinkedTable(Of articoloCategorieWeb)(sourceSession, context)
+                            ImportTable(Of gruppoStatistico)(sourceSession, context)
+                            ImportTable(Of articoloGruppoStatistico)(sourceSession, context)
+                            ImportLinkedTable(Of articoloUpsell)(sourceSession, context)
+                            ImportTable(Of aziRisorse)(sourceSession, context)
+                            ImportTable(Of cab)(sourceSession, context)
+                            ImportTable(Of contante)(sourceSession, context)
+                            ImportTable(Of chiusura)(sourceSession, context)
+                            ImportTable(Of chiusuraConteggio)(sourceSession, context)
+                            ImportLinkedTable(Of clienteServizi)(sourceSession, context)
+                            ImportTable(Of eCLanguage)(sourceSession, context)
+                            ImportLinkedTable(Of famigliaCategorieWeb)(sourceSession, context)
+                            ImportLinkedTable(Of famigliaImmagine)(sourceSession, context)
+                            ImportTable(Of immaginiArticolo)(sourceSession, context)
+                            ImportTable(Of movimentiDiCassa)(sourceSession, context)
+                            ImportTable(Of movimento)(sourceSession, context)
+                            ImportTable(Of msgTemplate)(sourceSession, context)
+                            ImportTable(Of riparazioneLaboratorio)(sourceSession, context)
+                            ImportTable(Of riparazioneStato)(sourceSession, context)
+                            ImportTable(Of riparazione)(sourceSession, context)
+                            ImportTable(Of riparazioneDocumento)(sourceSession, context)
+                            ImportTable(Of riparazioneNote)(sourceSession, context)
+                            ImportTable(Of riparazioneRiga)(sourceSession, context)
+                            ImportTable(Of riparazioneStatoHistory)(sourceSession, context)
+                            ImportTable(Of sede_ddtTes)(sourceSession, context)
+                            ImportTable(Of sede_ddtRig)(sourceSession, context)
+                            ImportTable(Of webCliente)(sourceSession, context)
+                            ImportTable(Of webOrdine)(sourceSession, context)
+                            ImportTable(Of webOrdineRig)(sourceSession, context)
+                            ImportTable(Of docCaricoTipo)(sourceSession, context)
+                            ImportTable(Of docCaricoTes)(sourceSession, context)
+                            ImportTable(Of docCaricoRig)(sourceSession, context)
+                            ImportTable(Of tag)(sourceSession, context)
+                            ImportTable(Of userLogMov)(sourceSession, context)
+                            ImportTable(Of layouts)(sourceSession, context)
+                            ImportTable(Of buoni)(sourceSession, context)
+                            ImportTable(Of tagClienti)(sourceSession, context)
+                            ImportTable(Of coupon)(sourceSession, context)
+                            ImportLinkedTable(Of coupon_articolo)(sourceSession, context)
+                            ImportTable(Of email_account)(sourceSession, context)
+                            ImportTable(Of coupon_code)(sourceSession, context)
+                            ImportTable(Of origine_documento)(sourceSession, context)
+                            ImportTable(Of tipo_pagamento_scontrino)(sourceSession, context)
+                            ImportTable(Of webCustomField)(sourceSession, context)
+                            ' All imports share this UnitOfWork and this is its only commit here. An
+                            ' exception from an unguarded import leaves the method before this line.
+                            UoW.CommitChanges()
+                        End Using
                     End Using
                 End Using
             End Using
-        End Using
-        SetSplashCaption("")
-        ' Opening stock is written after the import layers are disposed, on a fresh layer with a
-        ' plain Session. Each logMov is saved on its own, and only for articles whose stock is not
-        ' zero.
-        Dim counter As Integer = 0
-        Using stockLayer As IDataLayer = SqlServerDataProvider.CreateDataLayerFromConnectionString(connectionString)
-            Using stockSession As New DevExpress.Xpo.Session(stockLayer)
-                Using articles As New XPCollection(Of articolo)(stockSession)
-                    Dim total As Integer = articles.Count
-                    For Each art As articolo In articles
-                        counter += 1
-                        ' Example: carico 10, scarico 3, giacenza 2 gives 9, which takes the
-                        ' positive branch. Carico 1, scarico 4, giacenza 0 gives -3, which takes
-                        ' the other branch.
-                        Dim stock As Decimal = (art.carico - art.scarico) + art.giacenza
-                        If stock <> 0 Then
-                            Dim movementLog As New logMov(stockSession)
-                            movementLog.gid = Guid.NewGuid()
-                            movementLog.dataCreazione = Now()
-                            movementLog.dataUltimaModifica = Now()
-                            movementLog.chiamante = ""
-                            If stock > 0 Then
-                                movementLog.tipo = ""
-                                movementLog.descrizione = ""
-                            Else
-                                movementLog.tipo = ""
-                                movementLog.descrizione = ""
+            SetSplashCaption("")
+            ' Opening stock is written after the import layers are disposed, on a fresh layer with a
+            ' plain Session. Each logMov is saved on its own, and only for articles whose stock is not
+            ' zero.
+            Dim counter As Integer = 0
+            Using stockLayer As IDataLayer = SqlServerDataProvider.CreateDataLayerFromConnectionString(connectionString)
+                Using stockSession As New DevExpress.Xpo.Session(stockLayer)
+                    Using articles As New XPCollection(Of articolo)(stockSession)
+                        Dim total As Integer = articles.Count
+                        For Each art As articolo In articles
+                            counter += 1
+                            ' Example: carico 10, scarico 3, giacenza 2 gives 9, which takes the
+                            ' positive branch. Carico 1, scarico 4, giacenza 0 gives -3, which takes
+                            ' the other branch.
+                            Dim stock As Decimal = (art.carico - art.scarico) + art.giacenza
+                            If stock <> 0 Then
+                                Dim movementLog As New logMov(stockSession)
+                                movementLog.gid = Guid.NewGuid()
+                                movementLog.dataCreazione = Now()
+                                movementLog.dataUltimaModifica = Now()
+                                movementLog.chiamante = ""
+                                If stock > 0 Then
+                                    movementLog.tipo = ""
+                                    movementLog.descrizione = ""
+                                Else
+                                    movementLog.tipo = ""
+                                    movementLog.descrizione = ""
+                                End If
+                                movementLog.qta = stock
+                                movementLog.Save()
+                                ' Progress is updated only for logged articles, so the counter shown
+                                ' can jump.
+                                SetSplashDescription(counter & " of " & total)
                             End If
-                            movementLog.qta = stock
-                            movementLog.Save()
-                            ' Progress is updated only for logged articles, so the counter shown
-                            ' can jump.
-                            SetSplashDescription(counter & " of " & total)
-                        End If
-                    Next
+                        Next
+                    End Using
                 End Using
             End Using
-        End Using
-        CloseSplash()
+        Finally
+            CloseSplash()
+        End Try
         XtraMessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 

@@ -138,4 +138,13 @@ Public Class ImportTests
         Assert.Equal(before, File.ReadAllBytes(TargetFile(_catalog)))
     End Sub
 
+    <Fact>
+    Public Sub AFailingDropClosesTheWaitForm()
+        CreateSource()
+
+        Assert.Throws(Of Reflection.TargetInvocationException)(Function() Import(_source, _catalog, 0))
+
+        Assert.Null(DevExpress.XtraSplashScreen.SplashScreenManager.Default)
+    End Sub
+
 End Class
