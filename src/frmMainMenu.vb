@@ -264,11 +264,12 @@ Public Class frmMainMenu
                             Catch ex As Exception
                                 Call New clsErrorHandler("", ex, "").handleError()
                             End Try
-                            ' A failure in docTesPagamento is swallowed. It only breaks into the
-                            ' debugger when one is attached.
+                            ' A failure in docTesPagamento is logged and shown, as for datiFattura, and the
+                            ' import goes on. It also breaks into the debugger when one is attached.
                             Try
                                 ImportTable(Of docTesPagamento)(sourceSession, context)
-                            Catch
+                            Catch ex As Exception
+                                Call New clsErrorHandler("", ex, "").handleError()
                                 If Debugger.IsAttached Then
                                     Debugger.Break()
                                 End If

@@ -139,6 +139,27 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub APaymentThatCannotBeReadIsLoggedAndReportedAndTheImportGoesOn()
+        CreateSource()
+        CreateTarget(_catalog)
+        Using connection As New SqliteConnection("Data Source=" & _source)
+            connection.Open()
+            Using command As New SqliteCommand("INSERT INTO docTesPagamento (gid, dataCreazione) VALUES ('" & Guid.NewGuid().ToString() & "', 'non una data')", connection)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim log As String = Path.Combine(AppPaths.GetApplicationDataFolder(), "errori.log")
+        Dim logged As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
+
+        Dim messages As List(Of String) = Import(_source, _catalog, 0)
+
+        Assert.Equal(2, messages.Count)
+        Assert.Contains("FormatException", messages(0))
+        Assert.True(New FileInfo(log).Length > logged)
+        Assert.Equal({"-3", "9"}, Query(_catalog, "SELECT qta FROM logMov ORDER BY qta"))
+    End Sub
+
+    <Fact>
     Public Sub AFailingDropClosesTheWaitForm()
         CreateSource()
 
