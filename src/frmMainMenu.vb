@@ -131,6 +131,7 @@ Public Class frmMainMenu
                 Next
             End Using
         End Using
+        CloseSplash()
 
     End Sub
     ''' <summary>
