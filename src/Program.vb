@@ -203,18 +203,21 @@ Friend NotInheritable Class Program
     End Function
 
     ''' <summary>
-    ''' If the error handler itself fails, the message is shown and the application exits in
-    ''' Finally, even if the message box throws.
+    ''' If the error handler itself fails, the message is shown and, on Abort or if the message box
+    ''' throws, the application exits in Finally. Retry and Ignore go on.
     ''' </summary>
     Private Shared Sub ThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
         Try
             Dim errorCapturer As New clsErrorHandler("GestioneApp.ThreadException", e.Exception)
             errorCapturer.handleError()
         Catch
+            Dim choice As DialogResult = DialogResult.Abort
             Try
-                XtraMessageBox.Show("Terribile errore catturato in fase di registrazione dell'errore!: fatal error!!!", "Errore FATALE!!!", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Error)
+                choice = XtraMessageBox.Show("Terribile errore catturato in fase di registrazione dell'errore!: fatal error!!!", "Errore FATALE!!!", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Error)
             Finally
-                Application.Exit()
+                If choice = DialogResult.Abort Then
+                    Application.Exit()
+                End If
             End Try
         End Try
     End Sub
