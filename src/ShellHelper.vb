@@ -50,12 +50,12 @@ Public NotInheritable Class ShellHelper
 
     Friend Shared Sub OpenPath(ByVal PathFileSti As String, ByVal DoProcess As Boolean)
         Try
-            ' When True, Explorer opens the path itself. When False, Explorer opens on the file's
-            ' parent folder with /select.
+            ' When True, Explorer opens the path itself. When False, Explorer opens the file's
+            ' parent folder with the file selected (/select).
             If DoProcess Then
                 Shell("explorer " + PathFileSti, AppWinStyle.NormalFocus)
             Else
-                Process.Start("explorer.exe", "/select," + Path.GetDirectoryName(PathFileSti))
+                Process.Start("explorer.exe", "/select," + PathFileSti)
             End If
         Catch
         End Try
