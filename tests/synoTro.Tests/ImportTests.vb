@@ -144,7 +144,9 @@ Public Class ImportTests
         CreateTarget(_catalog)
         Using connection As New SqliteConnection("Data Source=" & _source)
             connection.Open()
-            Using command As New SqliteCommand("INSERT INTO docTesPagamento (gid, dataCreazione) VALUES ('" & Guid.NewGuid().ToString() & "', 'non una data')", connection)
+            Using command As New SqliteCommand("INSERT INTO docTesPagamento (gid, dataCreazione) VALUES (@gid, @data)", connection)
+                command.Parameters.AddWithValue("@gid", Guid.NewGuid().ToString())
+                command.Parameters.AddWithValue("@data", "non una data")
                 command.ExecuteNonQuery()
             End Using
         End Using
