@@ -32,15 +32,15 @@ Public Class frmMainMenu
         Me.FilePathEdit.Text = AppPaths.GetDatabaseFilePath()
     End Sub
     Private Sub showParameters()
-        Me.ServerEdit.EditValue = ConnectionInfoBuilder.GetPrimaryValue()
-        Me.DatabaseEdit.EditValue = ConnectionInfoBuilder.GetSecondaryValue()
+        Me.ServerEdit.EditValue = ConnectionInfoBuilder.GetServerName()
+        Me.DatabaseEdit.EditValue = ConnectionInfoBuilder.GetDatabaseName()
         ' Assigning SelectedIndex can raise AuthModeCombo_SelectedIndexChanged, which also
         ' enables, loads or clears the credential fields.
         Me.AuthModeCombo.SelectedIndex = ConnectionInfoBuilder.GetMode()
         ' Stored credentials are loaded only for index 1.
         If Me.AuthModeCombo.SelectedIndex = 1 Then
-            Me.UserNameEdit.EditValue = ConnectionInfoBuilder.GetTertiaryValue()
-            Me.PasswordEdit.EditValue = ConnectionInfoBuilder.GetQuaternaryValue()
+            Me.UserNameEdit.EditValue = ConnectionInfoBuilder.GetUserName()
+            Me.PasswordEdit.EditValue = ConnectionInfoBuilder.GetPassword()
         End If
     End Sub
     Private Sub ExitButton_Click(sender As Object, e As EventArgs) Handles ExitButton.Click
@@ -79,7 +79,7 @@ Public Class frmMainMenu
 
         ' This connection is always built from server and database alone, whatever the
         ' authentication choice.
-        Using DL As IDataLayer = SqlServerDataProvider.CreateDataLayerFromConnectionString(ConnectionInfoBuilder.FormatPair(Me.ServerEdit.Text, Me.DatabaseEdit.Text))
+        Using DL As IDataLayer = SqlServerDataProvider.CreateDataLayerFromConnectionString(ConnectionInfoBuilder.FormatIntegratedConnectionString(Me.ServerEdit.Text, Me.DatabaseEdit.Text))
             Using UoW As New UnitOfWork(DL)
                 Call getTable(UoW, listProduttori)
                 Call getTable(UoW, ListMarca)
@@ -181,11 +181,11 @@ Public Class frmMainMenu
         End If
         ShowSplash()
         Try
-            Dim connectionString As String = ConnectionInfoBuilder.FormatPair(Me.ServerEdit.Text, Me.DatabaseEdit.Text)
+            Dim connectionString As String = ConnectionInfoBuilder.FormatIntegratedConnectionString(Me.ServerEdit.Text, Me.DatabaseEdit.Text)
             ' Index 1 maps to SQL Server authentication with the typed user and password. Any other
             ' index uses the server and database pair alone.
             If Me.AuthModeCombo.SelectedIndex = 1 Then
-                connectionString = ConnectionInfoBuilder.FormatWithMode(Me.ServerEdit.Text, Me.DatabaseEdit.Text, ConnectionInfoBuilder.InfoMode.SqlServerAuthentication, Me.UserNameEdit.Text, Me.PasswordEdit.Text)
+                connectionString = ConnectionInfoBuilder.FormatConnectionString(Me.ServerEdit.Text, Me.DatabaseEdit.Text, ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication, Me.UserNameEdit.Text, Me.PasswordEdit.Text)
             End If
             ' AutoCreateOption.None keeps XPO from creating or altering the source schema.
             Using accessLayer As IDataLayer = XpoDefault.GetDataLayer(AccessConnectionProvider.GetConnectionString(Me.FilePathEdit.Text, String.Empty, "<access-db-password>"), AutoCreateOption.None)
@@ -463,8 +463,8 @@ Public Class frmMainMenu
         If Me.AuthModeCombo.SelectedIndex = 1 Then
             Me.UserNameEdit.Enabled = True
             Me.PasswordEdit.Enabled = True
-            Me.PasswordEdit.EditValue = ConnectionInfoBuilder.GetQuaternaryValue()
-            Me.UserNameEdit.EditValue = ConnectionInfoBuilder.GetTertiaryValue()
+            Me.PasswordEdit.EditValue = ConnectionInfoBuilder.GetPassword()
+            Me.UserNameEdit.EditValue = ConnectionInfoBuilder.GetUserName()
         Else
             Me.UserNameEdit.Enabled = False
             Me.PasswordEdit.Enabled = False

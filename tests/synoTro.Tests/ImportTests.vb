@@ -45,7 +45,7 @@ Public Class ImportTests
     ''' A target that already holds the source's producer, an old article, and the two tables that only the drop knows.
     ''' </summary>
     Private Sub CreateTarget(ByVal catalog As String)
-        Using layer As IDataLayer = SqlServerDataProvider.CreateDataLayerWithOption(ConnectionInfoBuilder.FormatPair(Server, catalog), AutoCreateOption.DatabaseAndSchema),
+        Using layer As IDataLayer = SqlServerDataProvider.CreateDataLayerWithOption(ConnectionInfoBuilder.FormatIntegratedConnectionString(Server, catalog), AutoCreateOption.DatabaseAndSchema),
               session As New Session(layer)
             session.UpdateSchema(GetType(articolo).Assembly)
             session.ExecuteNonQuery("CREATE TABLE importBackUp (gid TEXT)")
@@ -118,10 +118,10 @@ Public Class ImportTests
 
         Assert.Equal({"2"}, Query(other, "SELECT COUNT(*) FROM logMov"))
         Assert.Equal({"VECCHIO"}, Query(_catalog, "SELECT idArticolo FROM articolo"))
-        Dim withCredentials As String = ConnectionInfoBuilder.FormatWithMode(Server, other, ConnectionInfoBuilder.InfoMode.SqlServerAuthentication, "cassa", "segreta")
+        Dim withCredentials As String = ConnectionInfoBuilder.FormatConnectionString(Server, other, ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication, "cassa", "segreta")
         Assert.Contains("User ID=cassa", withCredentials)
         Assert.Contains("Password=segreta", withCredentials)
-        Assert.Contains("Integrated Security=True", ConnectionInfoBuilder.FormatPair(Server, other))
+        Assert.Contains("Integrated Security=True", ConnectionInfoBuilder.FormatIntegratedConnectionString(Server, other))
     End Sub
 
     <Fact>

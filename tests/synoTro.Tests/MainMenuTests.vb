@@ -8,12 +8,12 @@ Public Class MainMenuTests
         Assert.NotNull(Sandbox.Folder)
     End Sub
 
-    Private Shared Sub StoreConnection(ByVal mode As ConnectionInfoBuilder.InfoMode)
-        ConnectionInfoBuilder.SetPrimaryValue("SRV\SQLEXPRESS")
-        ConnectionInfoBuilder.SetSecondaryValue("Negozio")
+    Private Shared Sub StoreConnection(ByVal mode As ConnectionInfoBuilder.AuthenticationMode)
+        ConnectionInfoBuilder.SetServerName("SRV\SQLEXPRESS")
+        ConnectionInfoBuilder.SetDatabaseName("Negozio")
         ConnectionInfoBuilder.SetMode(mode)
-        ConnectionInfoBuilder.SetTertiaryValue("cassa")
-        ConnectionInfoBuilder.SetQuaternaryValue("segreta")
+        ConnectionInfoBuilder.SetUserName("cassa")
+        ConnectionInfoBuilder.SetPassword("segreta")
     End Sub
 
     Private Shared Function Fields(ByVal menu As frmMainMenu) As String()
@@ -22,7 +22,7 @@ Public Class MainMenuTests
 
     <Fact>
     Public Sub OpensWithTheStoredConnectionAndSwitchesTheCredentials()
-        StoreConnection(ConnectionInfoBuilder.InfoMode.SqlServerAuthentication)
+        StoreConnection(ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication)
         Ui.Run(
             Sub()
                 Using menu As New frmMainMenu()
@@ -45,7 +45,7 @@ Public Class MainMenuTests
 
     <Fact>
     Public Sub IntegratedAuthenticationShowsNoCredentials()
-        StoreConnection(ConnectionInfoBuilder.InfoMode.Integrated)
+        StoreConnection(ConnectionInfoBuilder.AuthenticationMode.Integrated)
         Ui.Run(
             Sub()
                 Using menu As New frmMainMenu()
@@ -58,13 +58,13 @@ Public Class MainMenuTests
 
     <Fact>
     Public Sub SettingsAreEncryptedAtRestAndAMissingOneGivesTheDefault()
-        StoreConnection(ConnectionInfoBuilder.InfoMode.SqlServerAuthentication)
+        StoreConnection(ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication)
         Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\CALTEVEX\NegozioFacile")
             Dim stored As String = String.Join("|", key.GetValueNames().Select(Function(name) name & "=" & CStr(key.GetValue(name))))
             Assert.DoesNotContain("Negozio", stored)
             Assert.DoesNotContain("segreta", stored)
         End Using
-        Assert.Equal("segreta", ConnectionInfoBuilder.GetQuaternaryValue())
+        Assert.Equal("segreta", ConnectionInfoBuilder.GetPassword())
         Assert.Equal("predefinito", RegistrySettings.GetInstance().getValue("MaiScritto", "predefinito", "Report"))
     End Sub
 

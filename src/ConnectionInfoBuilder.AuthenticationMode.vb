@@ -3,7 +3,7 @@ Partial Friend NotInheritable Class ConnectionInfoBuilder
     ''' <summary>
     ''' The authentication choices, in the order of the main menu's AuthModeCombo.
     ''' </summary>
-    Friend Enum InfoMode
+    Friend Enum AuthenticationMode
         Integrated = 0
         SqlServerAuthentication = 1
     End Enum
