@@ -68,7 +68,7 @@ Partial Class frmAttivaLicenza
         '
         'ExitButton
         '
-        Me.ExitButton.ImageOptions.Image = Resources2.GetBitmap2()
+        Me.ExitButton.ImageOptions.Image = KeyResources.GetArchive_32x321()
         Me.ExitButton.Location = New System.Drawing.Point(12, 303)
         Me.ExitButton.Name = "OK_Button"
         Me.ExitButton.Size = New System.Drawing.Size(271, 36)
@@ -104,7 +104,7 @@ Partial Class frmAttivaLicenza
         '
         'ActivateButton
         '
-        Me.ActivateButton.ImageOptions.Image = Resources2.GetBitmap5()
+        Me.ActivateButton.ImageOptions.Image = KeyResources.GetImageMsBuild()
         Me.ActivateButton.Location = New System.Drawing.Point(287, 303)
         Me.ActivateButton.Name = "Contulta_Button"
         Me.ActivateButton.Size = New System.Drawing.Size(273, 36)

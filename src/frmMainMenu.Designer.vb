@@ -223,7 +223,7 @@ Partial Class frmMainMenu
         '
         'ExitButton
         '
-        Me.ExitButton.ImageOptions.Image = Resources2.GetBitmap2()
+        Me.ExitButton.ImageOptions.Image = KeyResources.GetArchive_32x321()
         Me.ExitButton.Location = New System.Drawing.Point(12, 357)
         Me.ExitButton.Name = "ExitButton"
         Me.ExitButton.Size = New System.Drawing.Size(301, 36)
@@ -358,7 +358,7 @@ Partial Class frmMainMenu
         Me.ClientSize = New System.Drawing.Size(632, 405)
         Me.Controls.Add(Me.LayoutControl)
         Me.IconOptions.Icon = CType(resources.GetObject("$this.IconOptions.Icon"), System.Drawing.Icon)
-        Me.IconOptions.Image = Resources2.GetBitmap7()
+        Me.IconOptions.Image = KeyResources.GetImageCreateTableXml()
         Me.Name = "frmMainMenu"
         Me.Text = ""
         CType(Me.Session, System.ComponentModel.ISupportInitialize).EndInit()

@@ -4,7 +4,7 @@
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "16.0.0.0"),  _
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
  Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
-Friend Module Resources2
+Friend Module KeyResources
 
     Private resourceMan As Global.System.Resources.ResourceManager
 
@@ -15,7 +15,7 @@ Friend Module Resources2
     '''</summary>
     Friend Function GetResourceManager() As Global.System.Resources.ResourceManager
         If Object.ReferenceEquals(resourceMan, Nothing) Then
-            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("My.Resources.Key", GetType(Resources2).Assembly)
+            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("My.Resources.Key", GetType(KeyResources).Assembly)
             resourceMan = temp
         End If
         Return resourceMan
@@ -32,7 +32,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap1() As System.Drawing.Bitmap
+    Friend Function GetNegozioFacile() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("NegozioFacile", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
@@ -40,7 +40,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap2() As System.Drawing.Bitmap
+    Friend Function GetArchive_32x321() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("Archive_32x321", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
@@ -48,7 +48,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap3() As System.Drawing.Bitmap
+    Friend Function GetImageCustomCode() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("ImageCustomCode", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
@@ -56,7 +56,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap4() As System.Drawing.Bitmap
+    Friend Function GetImageDesignerCode() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("ImageDesignerCode", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
@@ -64,7 +64,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap5() As System.Drawing.Bitmap
+    Friend Function GetImageMsBuild() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("ImageMsBuild", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
@@ -72,7 +72,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap6() As System.Drawing.Bitmap
+    Friend Function GetImagemXml() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("ImagemXml", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
@@ -80,7 +80,7 @@ Friend Module Resources2
     '''<summary>
     '''  Cerca una risorsa localizzata di tipo System.Drawing.Bitmap.
     '''</summary>
-    Friend Function GetBitmap7() As System.Drawing.Bitmap
+    Friend Function GetImageCreateTableXml() As System.Drawing.Bitmap
         Dim obj As Object = GetResourceManager().GetObject("ImageCreateTableXml", resourceCulture)
         Return CType(obj, System.Drawing.Bitmap)
     End Function
