@@ -8,7 +8,7 @@ Public NotInheritable Class ShellHelper
     ''' Any edition not listed here, including values added to EditionKind later, falls back to the
     ''' Italian resource name.
     ''' </summary>
-    Friend Shared Function GetTierName(ByVal [Type] As AppPaths.EditionKind) As String
+    Friend Shared Function GetLanguageResourceName(ByVal [Type] As AppPaths.EditionKind) As String
         Dim retValue As String
         Select Case [Type]
             Case AppPaths.EditionKind.English
@@ -32,11 +32,11 @@ Public NotInheritable Class ShellHelper
     ''' <summary>
     ''' DecimalMath does the work, so rounding follows that helper.
     ''' </summary>
-    Friend Shared Function SubtractDecimal(ByRef x As Decimal, ByVal SubValue As Decimal) As Decimal
+    Friend Shared Function RemovePercentRounded(ByRef x As Decimal, ByVal SubValue As Decimal) As Decimal
         Return DecimalMath.RemovePercentRounded(x, SubValue)
     End Function
 
-    Friend Shared Function AddDecimal(ByRef x As Decimal, ByVal AddValue As Decimal) As Decimal
+    Friend Shared Function AddPercentRounded(ByRef x As Decimal, ByVal AddValue As Decimal) As Decimal
         Return DecimalMath.AddPercentRounded(x, AddValue)
     End Function
 
