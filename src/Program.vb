@@ -25,7 +25,7 @@ Friend NotInheritable Class Program
         ' DPI awareness has to be set before any form is created, or the first windows are scaled
         ' by the system instead of by the controls.
         DevExpress.XtraEditors.WindowsFormsSettings.SetDPIAware()
-        ' Skins are registered before one is selected by name at 33.
+        ' Skins are registered before one is selected by name.
         DevExpress.UserSkins.BonusSkins.Register()
         DevExpress.Skins.SkinManager.EnableFormSkins()
         DevExpress.LookAndFeel.UserLookAndFeel.Default.SetSkinStyle("Office 2016 Black")
@@ -227,7 +227,7 @@ Friend NotInheritable Class Program
             ' CType throws if ExceptionObject is not an Exception, which leads to the catch and an
             ' exit.
             Dim ex As Exception = CType(e.ExceptionObject, Exception)
-            Dim errorCapturer As New clsErrorHandler("GestioneApp.ThreadException", CType(e.ExceptionObject, Exception))
+            Dim errorCapturer As New clsErrorHandler("GestioneApp.ThreadException", ex)
             errorCapturer.handleError(False)
         Catch
             Try
