@@ -37,8 +37,8 @@ Public Class frmMainMenu
         ' Assigning SelectedIndex can raise AuthModeCombo_SelectedIndexChanged, which also
         ' enables, loads or clears the credential fields.
         Me.AuthModeCombo.SelectedIndex = ConnectionInfoBuilder.GetMode()
-        ' Stored credentials are loaded only for index 1.
-        If Me.AuthModeCombo.SelectedIndex = 1 Then
+        ' Stored credentials are loaded only for SQL Server authentication.
+        If Me.AuthModeCombo.SelectedIndex = ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication Then
             Me.UserNameEdit.EditValue = ConnectionInfoBuilder.GetUserName()
             Me.PasswordEdit.EditValue = ConnectionInfoBuilder.GetPassword()
         End If
@@ -182,9 +182,9 @@ Public Class frmMainMenu
         ShowSplash()
         Try
             Dim connectionString As String = ConnectionInfoBuilder.FormatIntegratedConnectionString(Me.ServerEdit.Text, Me.DatabaseEdit.Text)
-            ' Index 1 maps to SQL Server authentication with the typed user and password. Any other
-            ' index uses the server and database pair alone.
-            If Me.AuthModeCombo.SelectedIndex = 1 Then
+            ' SQL Server authentication takes the typed user and password. Any other choice uses the
+            ' server and database alone.
+            If Me.AuthModeCombo.SelectedIndex = ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication Then
                 connectionString = ConnectionInfoBuilder.FormatConnectionString(Me.ServerEdit.Text, Me.DatabaseEdit.Text, ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication, Me.UserNameEdit.Text, Me.PasswordEdit.Text)
             End If
             ' AutoCreateOption.None keeps XPO from creating or altering the source schema.
@@ -456,11 +456,11 @@ Public Class frmMainMenu
     End Sub
 
     ''' <summary>
-    ''' Index 1 enables the fields and reloads the stored credentials. Any other index disables them
-    ''' and clears them to String.Empty.
+    ''' SQL Server authentication enables the fields and reloads the stored credentials. Any other
+    ''' choice disables them and clears them to String.Empty.
     ''' </summary>
     Private Sub AuthModeCombo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AuthModeCombo.SelectedIndexChanged
-        If Me.AuthModeCombo.SelectedIndex = 1 Then
+        If Me.AuthModeCombo.SelectedIndex = ConnectionInfoBuilder.AuthenticationMode.SqlServerAuthentication Then
             Me.UserNameEdit.Enabled = True
             Me.PasswordEdit.Enabled = True
             Me.PasswordEdit.EditValue = ConnectionInfoBuilder.GetPassword()
