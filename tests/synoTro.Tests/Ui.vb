@@ -60,6 +60,8 @@ Friend Module Sandbox
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "synoTro.Tests." & Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("SYNOTRO_SQLSERVER_DIR", IO.Path.Combine(path, "sqlserver"))
         Directory.CreateDirectory(path)
+        ' Mono's file dialog spins when the last folder that its config holds (an earlier clone's) is gone
+        File.Delete(IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), ".mono", "mwf_config"))
         AssemblyLoader.LoadEmbeddedAssembly("dn_crypt.dll", "dn_crypt")
         Return path
     End Function
